@@ -523,7 +523,7 @@ Public Class Form1
             Button3.Enabled = False
 
             'イメージオブジェクトに対象の画像をセット
-            myImage = New Bitmap("\Program Files\Qualalin_calendar\calendar_image\image70\" & CStr(imageArray(ImageNo)))
+            myImage = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70\" & CStr(imageArray(ImageNo))))
 
             '画像とタイトルを表示
             PictureBox1.Visible = True

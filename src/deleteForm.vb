@@ -104,7 +104,7 @@ Public Class deleteForm
         '画像名と一緒に表示される画像を読み込む
         Dim img As Image
         ' delNo indexes imageArray and titleArray directly, relying on that row alignment.
-        img = New Bitmap("\Program Files\Qualalin_calendar\calendar_image\image70" & "\" & CStr(imageArray(delNo)))
+        img = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70" & "\" & CStr(imageArray(delNo))))
 
         'ピクチャーボックスにその画像を表示
         PictureBox1.Image = img
@@ -133,10 +133,11 @@ Public Class deleteForm
             Case MsgBoxResult.Ok
                 nenTukiCheck = 2525
 
-                ' nenStr and tukiStr still hold the year and month of the last entry read at load,
-                ' not the selected one; CInt throws on non-numeric text.
-                nen = CInt(nenStr)
-                tuki = CInt(tukiStr)
+                ' The calendar opens on the year and month of the selected row (year-month-day);
+                ' CInt throws on non-numeric text.
+                Dim ymd As String() = ListBox1.Text.Split("-"c)
+                nen = CInt(ymd(0))
+                tuki = CInt(ymd(1))
 
                 ' The child at delNo is removed, so the root's children must be the appointments,
                 ' in the same order as the list rows.

@@ -161,7 +161,7 @@ Public Class yotei_Form2
             Dim myXmargin As Integer = 28
             Dim myYmargin As Integer = 1
 
-            mImage = New System.Drawing.Bitmap("\Program Files\Qualalin_calendar\calendar_image\image70\" & imageArray(no - 1 + Module1.ImageNo).ToString)
+            mImage = New System.Drawing.Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70\" & imageArray(no - 1 + Module1.ImageNo).ToString))
             Module1.selectedImageNo = Module1.ImageNo
             Module1.allNo = 0
 
@@ -228,8 +228,6 @@ Public Class yotei_Form2
         Module1.begin = Module1.beginNo
         Module1.last = Module1.lastNo
         Module1.allNo = 1
-
-        mImage.Dispose()
 
 
         '選んだアイコンをデータファイルへ書き込む処理をする
@@ -341,8 +339,15 @@ Public Class yotei_Form2
     End Sub
 
     ''' <summary>
-    ''' The Right and Left arrow keys page like the &gt;&gt; and &lt;&lt; panels.
+    ''' The Right and Left arrow keys page like the &gt;&gt; and &lt;&lt; panels. A focused button would
+    ''' take them to move the focus, so ProcessDialogKey hands them to this handler first.
     ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData <> Keys.Right And keyData <> Keys.Left Then Return MyBase.ProcessDialogKey(keyData)
+        OnKeyDown(New KeyEventArgs(keyData))
+        Return True
+    End Function
+
     Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
 
@@ -369,22 +374,19 @@ Public Class yotei_Form2
         closeForm.Close()
         closeForm = Nothing
     End Sub
-    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
-        Dispose()
-    End Sub
 
-    Private Sub Panel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel2.Click
+    Private Sub Panel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel2.Click, Label2.Click
         Call PreviousButton()
     End Sub
 
-    Private Sub Panel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel3.Click
+    Private Sub Panel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel3.Click, Label3.Click
         Call NextButton()
     End Sub
 
     ''' <summary>
     ''' The panels act as buttons: grey while the left button is down, Gainsboro again on release.
     ''' </summary>
-    Private Sub Panel2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown
+    Private Sub Panel2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown, Label2.MouseDown
         Select Case e.Button
             Case System.Windows.Forms.MouseButtons.Left   '←ボタンが押された
                 '←ボタンが押されているときの処理
@@ -396,7 +398,7 @@ Public Class yotei_Form2
     End Sub
 
 
-    Private Sub Panel2_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseUp
+    Private Sub Panel2_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseUp, Label2.MouseUp
         Select Case e.Button
             Case System.Windows.Forms.MouseButtons.Left   '←ボタンが離された
                 '←ボタンが離されたときの処理
@@ -407,7 +409,7 @@ Public Class yotei_Form2
         End Select
     End Sub
 
-    Private Sub Panel3_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel3.MouseDown
+    Private Sub Panel3_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel3.MouseDown, Label3.MouseDown
         Select Case e.Button
             Case System.Windows.Forms.MouseButtons.Left   '←ボタンが押された
                 '←ボタンが押されているときの処理
@@ -417,7 +419,7 @@ Public Class yotei_Form2
                 'その他のボタンが押されているときの処理
         End Select
     End Sub
-    Private Sub Panel3_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel3.MouseUp
+    Private Sub Panel3_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel3.MouseUp, Label3.MouseUp
         Select Case e.Button
             Case System.Windows.Forms.MouseButtons.Left   '←ボタンが離された
                 '←ボタンが離されたときの処理
