@@ -4,13 +4,11 @@ Imports System.Xml
 Public Class CalendarScreenTests
     Inherits ScreenTest
 
-    Private ReadOnly thisMonth As String = $"{Today.Year}年{Today.Month}月"
-
     <Fact>
     Sub StartShowsThisMonthWithItsPlansInGold()
         WritePlans($"card01.png,{Today.Year},{Today.Month},10,会議")
         Dim f = ShowCalendar()
-        Assert.Equal(thisMonth, f.Label1.Text)
+        Assert.Equal(ThisMonth, f.Label1.Text)
         Assert.Equal("日月火水木金土", String.Concat(f.Panel1.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
         Dim cells = f.Panel2.Controls.OfType(Of Button)().ToList()
         Assert.Equal(42, cells.Count)
@@ -81,7 +79,7 @@ Public Class CalendarScreenTests
         f.Button2.PerformClick()
         f.Button2.PerformClick()
         f.Button5.PerformClick()
-        Assert.Equal(thisMonth, f.Label1.Text)
+        Assert.Equal(ThisMonth, f.Label1.Text)
     End Sub
 
     <Fact>

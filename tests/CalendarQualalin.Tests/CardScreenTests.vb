@@ -76,7 +76,7 @@ Public Class CardScreenTests
         c.Button1.PerformClick()
         Assert.Equal(shown, Opened(Of Form1)().Label1.Text)
         c.Button3.PerformClick()
-        Assert.Equal($"{Today.Year}年{Today.Month}月", Opened(Of Form1)().Label1.Text)
+        Assert.Equal(ThisMonth, Opened(Of Form1)().Label1.Text)
     End Sub
 
     <Fact>

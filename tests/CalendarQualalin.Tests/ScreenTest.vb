@@ -14,6 +14,7 @@ Public MustInherit Class ScreenTest
     Protected Const PlansFile As String = "/Program Files/Qualalin_calendar/data/calendarInfo.xml"
     Protected Const MonthFile As String = "/Program Files/Qualalin_calendar/data/monthInfo.xml"
     Protected ReadOnly Today As Date = Date.Today
+    Protected ReadOnly ThisMonth As String = $"{Today.Year}年{Today.Month}月"
 
     Protected Sub New()
         For Each name In {PlansFile, MonthFile}
