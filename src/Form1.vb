@@ -112,8 +112,8 @@ Public Class Form1
         hiArray = New ArrayList                                   '日保持用の配列を初期化
         titleArray = New ArrayList                                'タイトル保持用の配列を初期化
 
-        ' Without calendarInfo.xml the lists stay empty, no day is highlighted, and the delete
-        ' button starts disabled.
+        ' Without calendarInfo.xml the lists stay empty, no day is gold, and the delete button
+        ' starts disabled.
         If System.IO.File.Exists("\Program Files\Qualalin_calendar\data\calendarInfo.xml") = True Then
 
             '保存場所を指定
@@ -184,7 +184,12 @@ Public Class Form1
     ''' </summary>
     Public Sub DateShow()
 
-        ' Each call adds new buttons, so old ones must be removed first or the grids would stack.
+        ' Each call adds new buttons, so old ones must be removed first or the grids would stack;
+        ' they and their fonts are disposed, or their handles would build up.
+        For Each oldButton As Control In New ArrayList(Panel2.Controls)
+            oldButton.Font.Dispose()
+            oldButton.Dispose()
+        Next
         Panel2.Controls.Clear()
 
         Dim lastDay As Integer                                        '月の日数格納用
@@ -257,19 +262,19 @@ Public Class Form1
                 .Font = New Font("ＭＳ Ｐゴシック", 11, FontStyle.Regular)
             End With
 
+            nowYearCheck = String.Compare(myYear, CStr(d.Year))
+            nowMonthCheck = String.Compare(myMonth, CStr(d.Month))
+            nowHiCheck = String.Compare(dayNo, CStr(d.Day))
+
+            If nowYearCheck = 0 And nowMonthCheck = 0 And nowHiCheck = 0 Then
+                myButton.ForeColor = Color.Navy
+                myButton.BackColor = Color.Pink
+                myButton.Font = New Font("Arial Black", 12, FontStyle.Bold)
+            End If
+
             If System.IO.File.Exists("\Program Files\Qualalin_calendar\data\calendarInfo.xml") = True Then
 
                 For myloop = 0 To imageArray.Count - 1
-
-                    nowYearCheck = String.Compare(nenArray(myloop), CStr(d.Year))
-                    nowMonthCheck = String.Compare(myMonth, CStr(d.Month))
-                    nowHiCheck = String.Compare(dayNo, CStr(d.Day))
-
-                    If nowMonthCheck = 0 And nowHiCheck = 0 Then
-                        myButton.ForeColor = Color.Navy
-                        myButton.BackColor = Color.Pink
-                        myButton.Font = New Font("Arial Black", 12, FontStyle.Bold)
-                    End If
 
                     '選択している年月に予定がある場合は、赤文字にボタンの背景をゴールドにする
                     nenCheck = String.Compare(nenArray(myloop), CStr(myYear))
@@ -526,6 +531,7 @@ Public Class Form1
             myImage = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70\" & CStr(imageArray(ImageNo))))
 
             '画像とタイトルを表示
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Visible = True
             PictureBox1.Image = myImage
             Label3.Visible = True
@@ -644,8 +650,10 @@ Public Class Form1
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        ' Cleared first so DateShow does not jump back to nen/tuki.
+        ' Cleared first so DateShow does not jump back to nen/tuki, and so WarekiShow shows no
+        ' earlier selected day with the new year.
         nenTukiCheck = 0
+        checkCheck = 0
         check = 0
         d = Now
         myYear = d.Year

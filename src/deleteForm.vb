@@ -107,6 +107,7 @@ Public Class deleteForm
         img = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70" & "\" & CStr(imageArray(delNo))))
 
         'ピクチャーボックスにその画像を表示
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = img
 
         'その画像と一緒にラベルに予定のタイトルを表示

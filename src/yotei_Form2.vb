@@ -302,7 +302,12 @@ Public Class yotei_Form2
     Sub NextButton()
         Module1.ImageNo = Module1.ImageNo + imageCount
 
-        ' Clear before redrawing, or the new cards are added on top of the old ones in Panel1.
+        ' Clear before redrawing, or the new cards are added on top of the old ones in Panel1. The
+        ' old pictures, captions, bitmaps and fonts are disposed, or their handles would build up.
+        For Each oldCard As Control In New ArrayList(Panel1.Controls)
+            If TypeOf oldCard Is PictureBox Then CType(oldCard, PictureBox).Image.Dispose() Else oldCard.Font.Dispose()
+            oldCard.Dispose()
+        Next
         Panel1.Controls.Clear()
 
         ' (ImageNo+6)/6 equals ImageNo/6+1, so ImageNo 6 gives page 2. If ImageShowGo wraps, it
@@ -320,7 +325,11 @@ Public Class yotei_Form2
             Module1.ImageNo = Module1.ImageNo - imageCount
         End If
 
-        ' Same as in NextButton: the old cards must go before ImageShowGo adds new ones.
+        ' Same as in NextButton: the old cards must go, disposed, before ImageShowGo adds new ones.
+        For Each oldCard As Control In New ArrayList(Panel1.Controls)
+            If TypeOf oldCard Is PictureBox Then CType(oldCard, PictureBox).Image.Dispose() Else oldCard.Font.Dispose()
+            oldCard.Dispose()
+        Next
         Panel1.Controls.Clear()
 
         Module1.pageNo = CInt(Module1.ImageNo / imageCount + 1)

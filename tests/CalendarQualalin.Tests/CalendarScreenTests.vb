@@ -15,6 +15,10 @@ Public Class CalendarScreenTests
         Assert.Equal(Date.DaysInMonth(Today.Year, Today.Month), cells.Where(Function(b) b.Enabled).Count())
         Assert.Equal(CInt(New Date(Today.Year, Today.Month, 1).DayOfWeek), cells.Where(Function(b) Not b.Enabled AndAlso b.Top = 0).Count())
         Assert.Equal({"10"}, cells.Where(Function(b) b.BackColor = Color.Gold).Select(Function(b) b.Text))
+        For i = 1 To 12
+            f.Button2.PerformClick()
+        Next
+        Assert.DoesNotContain(f.Panel2.Controls.OfType(Of Button)(), Function(b) b.BackColor = Color.Pink)
     End Sub
 
     <Theory>
@@ -76,10 +80,15 @@ Public Class CalendarScreenTests
     <Fact>
     Sub NowButtonReturnsToThisMonth()
         Dim f = ShowCalendar()
-        f.Button2.PerformClick()
+        Module1.nen = 2024
+        Module1.tuki = 2
+        Module1.nenTukiCheck = 2525
+        f.DateShow()
+        ClickDay(f, 29)
         f.Button2.PerformClick()
         f.Button5.PerformClick()
         Assert.Equal(ThisMonth, f.Label1.Text)
+        Assert.Equal("", f.Label2.Text)
     End Sub
 
     <Fact>
