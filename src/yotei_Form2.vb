@@ -37,7 +37,7 @@ Public Class yotei_Form2
     ''' <summary>
     ''' Loads the card list, computes the page count and draws the current page.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub yotei_Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.WindowState = FormWindowState.Maximized
 
         Label4.Text = Module1.myYear & "年" & Module1.selectMonth & "月" & Module1.selectDate & "日"
@@ -357,7 +357,7 @@ Public Class yotei_Form2
         Return True
     End Function
 
-    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub yotei_Form2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
 
             Case Keys.Right
