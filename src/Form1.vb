@@ -206,7 +206,7 @@ Public Class Form1
         '年月表示部 (西暦)
         Label1.Text = myYear & "年" & myMonth & "月"
 
-        Dim nenTuki As String = myYear & "/" & myMonth & "/" & "1"
+        Dim nenTuki As String = myYear & "/" & myMonth & "/1"
         ' Weekday gives 1 for Sunday through 7 for Saturday, so lineUp (0 to 6) is the number of
         ' leading cells. A month starting on Wednesday gives Weekday 4 and lineUp 3.
         Dim youbi As DateTime = CDate(nenTuki)
@@ -306,7 +306,7 @@ Public Class Form1
             Case 1, 2, 3, 4, 5, 6
 
                 ' Month 0 stands for December, the month before January.
-                Select Case ((myMonth - 1))                        'myMonth - 1 = beforeMonth
+                Select Case myMonth - 1                            'myMonth - 1 = beforeMonth
 
                     Case 0, 1, 3, 5, 7, 8, 10
 
@@ -458,20 +458,20 @@ Public Class Form1
 
         '選択年を子ノードに追加
         Dim YearText As Xml.XmlText = myDocument.CreateTextNode(CStr(myYear)) '文字列にキャストして代入
-        Dim yearAddChild As Xml.XmlNode = Year.AppendChild(YearText)
+        Year.AppendChild(YearText)
 
         '月要素ノード作成
         Dim Month As Xml.XmlElement = myDocument.CreateElement("選択月")
 
         '月を子ノードに追加
         Dim MonthText As Xml.XmlText = myDocument.CreateTextNode(CStr(selectMonth)) '文字列にキャストして代入
-        Dim monthAddChild As Xml.XmlNode = Month.AppendChild(MonthText)
+        Month.AppendChild(MonthText)
 
         '親ノード(myDocument)に子ノード(Year)を追加
-        Dim addYearChild As Xml.XmlNode = myDocument.DocumentElement.AppendChild(Year)
+        myDocument.DocumentElement.AppendChild(Year)
 
         '親ノード(myDocument)に子ノード(Month)を追加
-        Dim addMonthChild As Xml.XmlNode = myDocument.DocumentElement.AppendChild(Month)
+        myDocument.DocumentElement.AppendChild(Month)
 
         'ファイルにノードを保存
         myDocument.Save("\Program Files\Qualalin_calendar\data\monthInfo.xml")

@@ -104,7 +104,7 @@ Public Class deleteForm
         '画像名と一緒に表示される画像を読み込む
         Dim img As Image
         ' delNo indexes imageArray and titleArray directly, relying on that row alignment.
-        img = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70" & "\" & CStr(imageArray(delNo))))
+        img = New Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70\" & CStr(imageArray(delNo))))
 
         'ピクチャーボックスにその画像を表示
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()

@@ -178,7 +178,7 @@ Public Class yotei_Form2
 
             Dim afterLabel As New Label()
             With afterLabel
-                .Font = New System.Drawing.Font("ＭＳ Ｐゴシック", CSng("9"), System.Drawing.FontStyle.Regular)
+                .Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9, System.Drawing.FontStyle.Regular)
                 .Size = New System.Drawing.Size(110, 16)
                 .TextAlign = System.Drawing.ContentAlignment.TopCenter
 
@@ -191,8 +191,7 @@ Public Class yotei_Form2
             End With
 
             AddHandler picBox.Click, New EventHandler(AddressOf Picture_Click)
-            Dim targetPanel As Panel = Panel1 '検索パネルのレイアウト
-            With targetPanel
+            With Panel1 '検索パネルのレイアウト
                 .Controls.Add(picBox)    'パネルから指定パラメータを検索
                 .Controls.Add(afterLabel)
             End With
