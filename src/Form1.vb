@@ -7,12 +7,12 @@ Public Class Form1
     Private myButton As Button                                  '押された日の数字を格納するボタン
     Private beforeMonthButton As Button                         'クリックした前月の日を格納するボタン
     Private nextMonthButton As Button                           'クリックした先月の日を格納するボタン
-    Dim dummyCheck As Integer
+    Dim planCheck As Integer
     Dim nowMonth As Integer
     Dim yearCheck As Integer                                    'うるう年の日数をチェックする備数字
-    Dim check As Integer = 0                                    '週
-    Dim check2 As Integer = 0                                   '曜日
-    Dim checkCheck As Integer                                   '選択した日の判定
+    Dim weekRow As Integer = 0                                  '週
+    Dim dayColumn As Integer = 0                                '曜日
+    Dim selectedDayCheck As Integer                             '選択した日の判定
     Dim readNen As Integer                                      '選択された年
     Dim readTuki As Integer                                     '選択された月
     Dim readHi As Integer                                       '選択された日
@@ -28,7 +28,7 @@ Public Class Form1
     '年月日保持用配列
     Dim imageArray, nenArray, tukiArray, hiArray, titleArray As ArrayList
     Dim selectednenTukiHi As String                             '選択された年と比較するための半角スラッシュを挟んだ年月日
-    Dim clickDate, clickDate2 As String                         'クリックされた日付判定用
+    Dim clickDate, planDate As String                           'クリックされた日付判定用
     Dim myImage As System.Drawing.Image                         '表示するイメージ
 
     ''' <summary>
@@ -235,7 +235,7 @@ Public Class Form1
         Dim nextDay As Integer
         Dim nextMonthDay As Integer
         Dim dayNo As Integer
-        Dim nextCheck As Integer
+        Dim nextMonthRow As Integer
 
 
         '選択された月の日数分ループし、日付表示
@@ -245,14 +245,14 @@ Public Class Form1
             myButton = New Button
 
             '改行処理
-            check = Int((dayNo + 6 + lineUp) / 7)
+            weekRow = Int((dayNo + 6 + lineUp) / 7)
             ' The 0-based cell index is dayNo + lineUp - 1. Adding 7 makes the row number 1-based.
             ' With lineUp 3 and dayNo 1: row Int(10/7) = 1, column 10 Mod 7 = 3, so the button
             ' sits at x 93, y 0.
-            check2 = (dayNo + 6 + lineUp) Mod 7
-            point = check2 * 31
+            dayColumn = (dayNo + 6 + lineUp) Mod 7
+            point = dayColumn * 31
             ' Rows are 21 px apart (20 px button plus 1 px gap), and row 1 is at y 0.
-            line = check * 21 - 21
+            line = weekRow * 21 - 21
 
             With myButton
                 .BackColor = Color.White
@@ -274,12 +274,12 @@ Public Class Form1
 
             If System.IO.File.Exists("\Program Files\Qualalin_calendar\data\calendarInfo.xml") = True Then
 
-                For myloop = 0 To imageArray.Count - 1
+                For planLoop = 0 To imageArray.Count - 1
 
                     '選択している年月に予定がある場合は、赤文字にボタンの背景をゴールドにする
-                    nenCheck = String.Compare(nenArray(myloop), CStr(myYear))
-                    monthCheck = String.Compare(tukiArray(myloop), CStr(myMonth))
-                    hiCheck = String.Compare(hiArray(myloop), myButton.Text)
+                    nenCheck = String.Compare(nenArray(planLoop), CStr(myYear))
+                    monthCheck = String.Compare(tukiArray(planLoop), CStr(myMonth))
+                    hiCheck = String.Compare(hiArray(planLoop), myButton.Text)
                     ' This runs after the today check, so a day with a plan ends up gold even when
                     ' it is today. Stored values must match the unpadded number text; a 月 of "03"
                     ' never equals "3".
@@ -390,7 +390,7 @@ Public Class Form1
         ' with lineUp 0 it is 14, two full rows.
         nextMonthDay = 42 - nokori
 
-        Select Case check2
+        Select Case dayColumn
             Case Is >= 0, Is <= 5
 
                 '来月の奴をカレンダーの最後尾に格納
@@ -402,9 +402,9 @@ Public Class Form1
                     ' column formula as the month's own days.
                     point = ((nokori + nextDay + 6) Mod 7) * 31
 
-                    nextCheck = Int((nokori + nextDay + 6) / 7)
+                    nextMonthRow = Int((nokori + nextDay + 6) / 7)
 
-                    line = nextCheck * 21 - 21
+                    line = nextMonthRow * 21 - 21
 
                     With nextMonthButton
                         .BackColor = Color.Silver
@@ -434,11 +434,11 @@ Public Class Form1
         selectDate = CInt(btn.Text)                                   '選択日
         selectMonth = myMonth                                         '選択月
         nowMonth = selectMonth
-        ' The save happens before PlanShow. PlanShow sets dummyCheck, and checkCheck must be 1
-        ' before WarekiShow so that it formats the clicked date.
+        ' The save happens before PlanShow. PlanShow sets planCheck, and selectedDayCheck must be
+        ' 1 before WarekiShow so that it formats the clicked date.
         selectMonthSave()                                             '選択日と月をxmlファイルに保存
         PlanShow()                                                    '選択された年月日に予定があれば表示
-        checkCheck = 1                                                '下で呼び出す関数WarekiShowの判断用
+        selectedDayCheck = 1                                          '下で呼び出す関数WarekiShowの判断用
         WarekiShow()                                                  '選択された日の曜日を表示
 
     End Sub
@@ -490,22 +490,22 @@ Public Class Form1
         'ファイルが存在しない=メソッド終了
         If System.IO.File.Exists("\Program Files\Qualalin_calendar\data\calendarInfo.xml") = False Then Exit Sub
 
-        Dim growCheck As Integer
+        Dim dateCheck As Integer
 
         'xmlファイルに登録された日付とクリックされた日付の比較
         clickDate = myYear & "/" & nowMonth & "/" & selectDate
 
         'xmlファイルに保存された月数ループ数
-        For yearLoop = 0 To imageArray.Count - 1
+        For planLoop = 0 To imageArray.Count - 1
 
             ' Joined as "year/month/day" text, so the date match is exact string equality.
-            clickDate2 = CStr(nenArray(yearLoop)) & "/" & CStr(tukiArray(yearLoop)) & "/" & CStr(hiArray(yearLoop))
-            growCheck = String.Compare(clickDate, clickDate2)
+            planDate = CStr(nenArray(planLoop)) & "/" & CStr(tukiArray(planLoop)) & "/" & CStr(hiArray(planLoop))
+            dateCheck = String.Compare(clickDate, planDate)
 
-            If growCheck = 0 Then
+            If dateCheck = 0 Then
                 'クリックされた年月日に予定あり
-                ImageNo = yearLoop
-                dummyCheck = 2525
+                ImageNo = planLoop
+                planCheck = 2525
 
                 '予定が存在する場合は削除ボタンを有効にする
                 Button4.Enabled = True
@@ -522,7 +522,7 @@ Public Class Form1
         Next
 
         'クリックされた年月日に合致する年月日がxmlファイル保存された場合
-        If dummyCheck = 2525 Then
+        If planCheck = 2525 Then
 
             ' A day that already has a plan cannot be given another one from the 予定 button.
             Button3.Enabled = False
@@ -602,7 +602,7 @@ Public Class Form1
         Dim formatDate As String = Nothing
 
         ' Until a day is clicked, formatDate stays Nothing and Label2 shows no date.
-        If checkCheck = 1 Then
+        If selectedDayCheck = 1 Then
 
             ' A month of 0 would make the DateTime constructor throw, so it is mapped to 12.
             If selectMonth = 0 Then
@@ -616,7 +616,7 @@ Public Class Form1
             formatDate = date1.ToString("gg yy年MM月dd日dddd", culture)
         End If
 
-        If dummyCheck = 2525 Then
+        If planCheck = 2525 Then
             Label2.ForeColor = Color.Red
             Label2.Text = formatDate & "の予定です。"
         Else
@@ -625,7 +625,7 @@ Public Class Form1
         End If
         ' Both flags are cleared so the next redraw or click starts with no plan and no nen/tuki
         ' override.
-        dummyCheck = 0
+        planCheck = 0
         nenTukiCheck = 0
     End Sub
 
@@ -653,8 +653,8 @@ Public Class Form1
         ' Cleared first so DateShow does not jump back to nen/tuki, and so WarekiShow shows no
         ' earlier selected day with the new year.
         nenTukiCheck = 0
-        checkCheck = 0
-        check = 0
+        selectedDayCheck = 0
+        weekRow = 0
         d = Now
         myYear = d.Year
         myMonth = d.Month
