@@ -12,9 +12,9 @@ Module Module1
 
     Public ImageNo As Integer
     ''' <summary>
-    ''' allNo = 1 means the card range saved in begin and last is redrawn.
+    ''' keepPageCheck = 1 means the card range saved in begin and last is redrawn.
     ''' </summary>
-    Public allNo As Integer
+    Public keepPageCheck As Integer
     Public pageNo As Integer
     Public selectedImageNo As Integer
 

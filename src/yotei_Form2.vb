@@ -81,9 +81,9 @@ Public Class yotei_Form2
         xReader.Close()
 
 
-        ' After a card was tapped, allNo is 1 and the page that was showing is restored instead of
-        ' page 1.
-        If Module1.allNo = 1 Then
+        ' After a card was tapped, keepPageCheck is 1 and the page that was showing is restored
+        ' instead of page 1.
+        If Module1.keepPageCheck = 1 Then
             Module1.ImageNo = Module1.selectedImageNo
         End If
         ' The page comes from the first card index, so ImageNo 12 gives 12/6+1 = 3. CInt rounds
@@ -107,16 +107,16 @@ Public Class yotei_Form2
             Exit Sub
         End If
 
-        ' allNo = 1 reuses the range saved by Picture_Click; otherwise the range follows pageNo,
-        ' so page 3 gives cards 12 to 17.
-        If Module1.allNo = 1 Then
+        ' keepPageCheck = 1 reuses the range saved by Picture_Click; otherwise the range follows
+        ' pageNo, so page 3 gives cards 12 to 17.
+        If Module1.keepPageCheck = 1 Then
             Module1.beginNo = Module1.begin
             Module1.lastNo = Module1.last
             Module1.ImageNo = Module1.selectedImageNo
         Else
             Module1.beginNo = Module1.pageNo * imageCount - imageCount
             Module1.lastNo = Module1.pageNo * imageCount - 1
-            Module1.allNo = 0
+            Module1.keepPageCheck = 0
         End If
         'ファイルが例え誤ってダブルクリックされたとしても正確に読み出される
 
@@ -163,7 +163,7 @@ Public Class yotei_Form2
 
             mImage = New System.Drawing.Bitmap(System.IO.File.OpenRead("\Program Files\Qualalin_calendar\calendar_image\image70\" & imageArray(no - 1 + Module1.ImageNo).ToString))
             Module1.selectedImageNo = Module1.ImageNo
-            Module1.allNo = 0
+            Module1.keepPageCheck = 0
 
             Dim picBox As New PictureBox
             With picBox
@@ -176,8 +176,8 @@ Public Class yotei_Form2
                 .Image = mImage
             End With
 
-            Dim afterLabel As New Label()
-            With afterLabel
+            Dim captionLabel As New Label()
+            With captionLabel
                 .Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9, System.Drawing.FontStyle.Regular)
                 .Size = New System.Drawing.Size(110, 16)
                 .TextAlign = System.Drawing.ContentAlignment.TopCenter
@@ -193,7 +193,7 @@ Public Class yotei_Form2
             AddHandler picBox.Click, New EventHandler(AddressOf Picture_Click)
             With Panel1 '検索パネルのレイアウト
                 .Controls.Add(picBox)    'パネルから指定パラメータを検索
-                .Controls.Add(afterLabel)
+                .Controls.Add(captionLabel)
             End With
 
         Next cnt
@@ -222,11 +222,11 @@ Public Class yotei_Form2
 
         Module1.showImage = selectImageName
 
-        ' Saving the range and setting allNo to 1 makes the next ImageShowGo redraw this same
-        ' page.
+        ' Saving the range and setting keepPageCheck to 1 makes the next ImageShowGo redraw this
+        ' same page.
         Module1.begin = Module1.beginNo
         Module1.last = Module1.lastNo
-        Module1.allNo = 1
+        Module1.keepPageCheck = 1
 
 
         '選んだアイコンをデータファイルへ書き込む処理をする
@@ -312,7 +312,7 @@ Public Class yotei_Form2
         ' (ImageNo+6)/6 equals ImageNo/6+1, so ImageNo 6 gives page 2. If ImageShowGo wraps, it
         ' resets pageNo to 1.
         Module1.pageNo = CInt((Module1.ImageNo + imageCount) / imageCount)
-        Module1.allNo = 0
+        Module1.keepPageCheck = 0
         ImageShowGo()
     End Sub
     Sub PreviousButton()
@@ -332,7 +332,7 @@ Public Class yotei_Form2
         Panel1.Controls.Clear()
 
         Module1.pageNo = CInt(Module1.ImageNo / imageCount + 1)
-        Module1.allNo = 0
+        Module1.keepPageCheck = 0
         ImageShowGo()
     End Sub
 

@@ -21,7 +21,7 @@ Public MustInherit Class ScreenTest
             If File.Exists(name) AndAlso Not File.Exists(name & ".kept") Then File.Move(name, name & ".kept")
             File.Delete(name)
         Next
-        Module1.allNo = 0
+        Module1.keepPageCheck = 0
         Module1.nenTukiCheck = 0
     End Sub
 
