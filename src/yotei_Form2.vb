@@ -301,12 +301,8 @@ Public Class yotei_Form2
     Sub NextButton()
         Module1.ImageNo = Module1.ImageNo + imageCount
 
-        ' Clear before redrawing, or the new cards are added on top of the old ones in Panel1. The
-        ' old pictures, captions, bitmaps and fonts are disposed, or their handles would build up.
-        For Each oldCard As Control In New ArrayList(Panel1.Controls)
-            If TypeOf oldCard Is PictureBox Then CType(oldCard, PictureBox).Image.Dispose() Else oldCard.Font.Dispose()
-            oldCard.Dispose()
-        Next
+        ' Clear before redrawing, or the new cards are added on top of the old ones in Panel1.
+        DisposeCards()
         Panel1.Controls.Clear()
 
         ' (ImageNo+6)/6 equals ImageNo/6+1, so ImageNo 6 gives page 2. If ImageShowGo wraps, it
@@ -315,6 +311,18 @@ Public Class yotei_Form2
         Module1.keepPageCheck = 0
         ImageShowGo()
     End Sub
+
+    ''' <summary>
+    ''' Disposes the cards in Panel1 with their bitmaps and caption fonts, or their handles would
+    ''' build up as the pages turn.
+    ''' </summary>
+    Private Sub DisposeCards()
+        For Each oldCard As Control In New ArrayList(Panel1.Controls)
+            If TypeOf oldCard Is PictureBox Then CType(oldCard, PictureBox).Image.Dispose() Else oldCard.Font.Dispose()
+            oldCard.Dispose()
+        Next
+    End Sub
+
     Sub PreviousButton()
         ' Going back from the first page jumps to the last six cards: with 114 cards ImageNo
         ' becomes 108, page 19.
@@ -325,10 +333,7 @@ Public Class yotei_Form2
         End If
 
         ' Same as in NextButton: the old cards must go, disposed, before ImageShowGo adds new ones.
-        For Each oldCard As Control In New ArrayList(Panel1.Controls)
-            If TypeOf oldCard Is PictureBox Then CType(oldCard, PictureBox).Image.Dispose() Else oldCard.Font.Dispose()
-            oldCard.Dispose()
-        Next
+        DisposeCards()
         Panel1.Controls.Clear()
 
         Module1.pageNo = CInt(Module1.ImageNo / imageCount + 1)
